@@ -110,7 +110,7 @@ Public Class frmMain
 
             If balance < frmView.Min Then TrayIcon.Icon = My.Resources.HI_nomoney
 
-            If LoginStat Then wb.Navigate("https://my.kyivstar.ua/tbmb/logout/perform.do") : LoginStat = False : useWB = False
+            If LoginStat Then wb.Navigate(My.Settings.SiteUrl & "/tbmb/logout/perform.do") : LoginStat = False : useWB = False
 
         End If
 
@@ -165,7 +165,7 @@ Public Class frmMain
             If GetInetStat() Then
                 cmsUpdate.Enabled = False
                 Check_New_Ver()
-                wb.Navigate("https://my.kyivstar.ua")
+                wb.Navigate(My.Settings.SiteUrl)
                 Timer2.Start()
                 TrayIcon.Text = "Загрузка..."
                 Timer3.Interval = UpdateInterval
@@ -194,7 +194,7 @@ Public Class frmMain
             cmsUpdate.Enabled = False
             Check_New_Ver()
             useWB = True
-            wb.Navigate("https://my.kyivstar.ua")
+            wb.Navigate(My.Settings.SiteUrl)
             UseLogin = True
             Timer2.Start()
             TrayIcon.Text = "Загрузка..."
@@ -285,7 +285,7 @@ Public Class frmMain
         newVer = ""
         bVer = ""
         Try
-            cl.DownloadFile(New Uri("http://updates.example/version.txt"), tpath)
+            cl.DownloadFile(New Uri(My.Settings.UpdateUrl & "/version.txt"), tpath)
         Catch ex As Net.WebException
             Exit Sub
         End Try
@@ -309,9 +309,9 @@ Public Class frmMain
 
         Dim w = My.Computer.Registry.CurrentUser.OpenSubKey("Software\KyivstarHIBC", True)
         If Val(newVer) > Val(cVer) Then
-            nText = "Доступна новая версия. Загрузить? (Вы можете сделать это самостоятельно по адресу http://updates.example)" & vbCrLf
+            nText = "Доступна новая версия. Загрузить? (Вы можете сделать это самостоятельно по адресу " & My.Settings.UpdateUrl & ")" & vbCrLf
             If MsgBox(nText & bVer.Trim("}").Trim("{"), MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                System.Diagnostics.Process.Start("http://updates.example/KyivStarHomeInetBalance.exe")
+                System.Diagnostics.Process.Start(My.Settings.UpdateUrl & "/KyivStarHomeInetBalance.exe")
             End If
         Else
             If ((bVer.Trim("}").Trim("{") <> "") And (r.getvalue("Note") <> bVer)) Then MsgBox(bVer.Trim("}").Trim("{"), MsgBoxStyle.Information) : w.SetValue("Note", bVer)
@@ -322,7 +322,7 @@ Public Class frmMain
 
 
     Public Function GetInetStat() As Boolean
-        Dim req As Net.HttpWebRequest = Net.WebRequest.Create("http://my.kyivstar.ua")
+        Dim req As Net.HttpWebRequest = Net.WebRequest.Create(My.Settings.SiteUrl)
         req.AllowAutoRedirect = True
         Try
             Dim Response As Net.HttpWebResponse = req.GetResponse
