@@ -57,8 +57,8 @@ Namespace Global.System.Windows.Forms
                             Dim html = reader.ReadToEnd, loaded = resp.ResponseUri
                             BeginInvoke(New Action(Sub() Me.Loaded(req, loaded, html)))
                         End Using
-                    Catch ex As WebException
-                        'как в браузере: страница не загрузилась, ReadyState остается Loading до Stop
+                    Catch ex As Exception When TypeOf ex Is WebException OrElse IsDisposed
+                        'как в браузере: страница не загрузилась (или браузер закрыт), ReadyState остается Loading до Stop
                     End Try
                 End Sub)
         End Sub

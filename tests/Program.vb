@@ -12,8 +12,12 @@ Module Program
         Return Global.WindowsApplication1.My.MyProject.Forms
     End Function
 
-    ''' <summary>A start: with no values the key is gone (first start), else the key holds them.</summary>
-    Public Function Start(ParamArray values() As String) As frmMain
+    ''' <summary>A start against the site (by default, a port that nothing listens on): with no values the key is gone (first start), else the key holds them.</summary>
+    Public Function Start(ByVal siteUrl As String, ParamArray values() As String) As frmMain
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
+        If siteUrl Is Nothing Then siteUrl = "http://127.0.0.1:" & FreePort()
+        Global.WindowsApplication1.My.MySettings.Default("SiteUrl") = siteUrl
+        Global.WindowsApplication1.My.MySettings.Default("UpdateUrl") = siteUrl & "/update"
         Registry.CurrentUser.DeleteSubKeyTree(KeyPath, False)
         If values.Length > 0 Then
             Dim k = Registry.CurrentUser.CreateSubKey(KeyPath)
@@ -43,6 +47,23 @@ Module Program
     Sub New()
         GetType(Global.WindowsApplication1.My.Resources.Resources).GetField("resourceMan", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, New SameIcons)
     End Sub
+
+    ''' <summary>A later start's registry key, as the settings window leaves it.</summary>
+    Public ReadOnly Stored() As String = {"LastUpdate", "10:20:30", "Balance", "12,5", "tOut", "5000", "constUpTOut", "75",
+                                               "UpdateInterval", "600000", "Login", "user", "Password", "secret", "Note", ""}
+
+    Public Function Changed(name As String, value As String) As String()
+        Dim values = Stored.ToArray
+        values(Array.IndexOf(values, name) + 1) = value
+        Return values
+    End Function
+
+    Public Function FreePort() As Integer
+        Dim probe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        probe.Start()
+        FreePort = CType(probe.LocalEndpoint, Net.IPEndPoint).Port
+        probe.Stop()
+    End Function
 
     Public Function RegValue(name As String) As Object
         Return Registry.CurrentUser.OpenSubKey(KeyPath).GetValue(name)

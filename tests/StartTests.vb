@@ -3,24 +3,14 @@ Imports WindowsApplication1
 Public Class StartTests
     Implements IDisposable
 
-    ''' <summary>A later start's registry key, as the settings window leaves it.</summary>
-    Public Shared ReadOnly Stored() As String = {"LastUpdate", "10:20:30", "Balance", "12,5", "tOut", "5000", "constUpTOut", "75",
-                                               "UpdateInterval", "600000", "Login", "user", "Password", "secret", "Note", ""}
-
     Public Sub Dispose() Implements IDisposable.Dispose
         CloseAll()
     End Sub
 
-    Private Shared Function Changed(name As String, value As String) As String()
-        Dim values = Stored.ToArray
-        values(Array.IndexOf(values, name) + 1) = value
-        Return values
-    End Function
-
     <Fact>
     Public Sub FirstStartCreatesTheKeyAndOpensTheSettings()
         Dim said = AnswerMessageBoxes(DialogResult.OK)
-        Start()
+        Start(Nothing)
         Assert.Contains("первый запуск", said.Single)
         Assert.Equal("5000", RegValue("tOut"))
         Assert.Equal("600000", RegValue("UpdateInterval"))
@@ -32,7 +22,7 @@ Public Class StartTests
     <Fact>
     Public Sub SettingsAreSavedToTheRegistryAndReadAtTheNextStart()
         AnswerMessageBoxes(DialogResult.OK)
-        Start()
+        Start(Nothing)
         Dim settings = Forms.frmSettings
         Assert.Equal("600000", settings.txtUpdateInterval.Text)
         settings.txtLogin.Text = "alice"
@@ -62,7 +52,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub LaterStartShowsTheStoredBalanceThenNoConnection()
-        Dim main = Start(Stored)
+        Dim main = Start(Nothing, Stored)
         Assert.Equal("Домашний Интернет - на счету: 12,50 грн.", main.TrayIcon.Text)
         Assert.Equal("Отсутствует соединение с сервером.", main.TrayIcon.BalloonTipText)
         Assert.Equal(ToolTipIcon.Error, main.TrayIcon.BalloonTipIcon)
@@ -71,7 +61,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub TheBalanceWindowShowsAtTheBottomRightAndHidesAgain()
-        Dim main = Start(Changed("tOut", "300"))
+        Dim main = Start(Nothing, Changed("tOut", "300"))
         Dim view = Forms.frmView
         GetType(frmMain).GetMethod("TrayIcon_MouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
             Invoke(main, {main.TrayIcon, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
@@ -91,7 +81,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub ExitFromTheTrayMenuEndsTheProgram()
-        Dim main = Start(Stored)
+        Dim main = Start(Nothing, Stored)
         main.cmsExit.PerformClick()
         Application.DoEvents()
         Assert.False(main.Visible)
