@@ -78,11 +78,13 @@ Module Program
         Assert.True(done(), "timed out")
     End Sub
 
+    Private answering As Timer
+
     ''' <summary>Answers each message box that comes with the given button; the texts go to the list.</summary>
     Public Function AnswerMessageBoxes(answer As DialogResult) As List(Of String)
         Dim texts As New List(Of String)
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
+        answering = New Timer With {.Interval = 50}
+        AddHandler answering.Tick, Sub()
                                For Each f As Form In Application.OpenForms
                                    If f.GetType.Name = "MessageBoxForm" AndAlso f.Visible Then
                                        texts.Add(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
@@ -91,12 +93,13 @@ Module Program
                                    End If
                                Next
                            End Sub
-        t.Start()
+        answering.Start()
         Return texts
     End Function
 
     ''' <summary>Closes every form the program left open, so that the next test starts afresh.</summary>
     Public Sub CloseAll()
+        If answering IsNot Nothing Then answering.Dispose()
         For Each f In Application.OpenForms.Cast(Of Form).ToList
             f.Dispose()
         Next
