@@ -60,7 +60,7 @@ Public Class frmMain
             Dim urlTmp As String = wb.Document.GetElementById("mainContentBlock").GetElementsByTagName("a").Item(1).OuterHtml.ToString
             frmView.UrlTar = urlTmp.Substring(urlTmp.IndexOf(ControlChars.Quote) + 1, urlTmp.LastIndexOf(ControlChars.Quote) - urlTmp.IndexOf(ControlChars.Quote) - 1)
 
-            If balance.ToString.Substring(balance.ToString.LastIndexOf(",") + 1).Length < 2 Then
+            If balance.ToString.Contains(",") And balance.ToString.Substring(balance.ToString.LastIndexOf(",") + 1).Length < 2 Then
                 TrayIcon.Text = "Домашний Интернет - на счету: " + balance.ToString + "0 грн."
                 frmView.bal = balance.ToString + "0"
             Else
@@ -141,6 +141,7 @@ Public Class frmMain
             Login = r.GetValue("Login")
             Password = r.GetValue("Password")
             r.Close()
+            Timer3.Interval = UpdateInterval
 
             MsgBox("Похоже это первый запуск." & vbCrLf & "Сейчас Вам будет показано окно настроек," & vbCrLf & "где нужно ввести необходимые параметры.", MsgBoxStyle.Information)
             frmSettings.StartPosition = FormStartPosition.CenterScreen
@@ -150,7 +151,7 @@ Public Class frmMain
             r = My.Computer.Registry.CurrentUser.OpenSubKey("Software\KyivstarHIBC", False)
             frmView.lastUpdate = r.GetValue("LastUpdate")
             Dim BAL1 = r.GetValue("Balance")
-            If BAL1.Substring(BAL1.LastIndexOf(",") + 1).Length < 2 Then TrayIcon.Text = "Домашний Интернет - на счету: " + BAL1 + "0 грн." : frmView.bal = BAL1 + "0" Else TrayIcon.Text = "Домашний Интернет - на счету: " + BAL1 + " грн." : frmView.bal = BAL1
+            If BAL1.Contains(",") And BAL1.Substring(BAL1.LastIndexOf(",") + 1).Length < 2 Then TrayIcon.Text = "Домашний Интернет - на счету: " + BAL1 + "0 грн." : frmView.bal = BAL1 + "0" Else TrayIcon.Text = "Домашний Интернет - на счету: " + BAL1 + " грн." : frmView.bal = BAL1
 
             tOut = Val(r.GetValue("tOut"))
             constUpTOut = Val(r.GetValue("constUpTOut"))
@@ -206,6 +207,7 @@ Public Class frmMain
                 TrayIcon.BalloonTipTitle = "Ошибка"
                 TrayIcon.ShowBalloonTip(tOut)
             End If
+            Timer3.Start()
         End If
     End Sub
 
@@ -226,6 +228,7 @@ Public Class frmMain
                 TrayIcon.Icon = My.Resources.HI_NoConnect
                 constUpTOut = 75
                 cmsUpdate.Enabled = True
+                Timer3.Start()
                 Exit Sub
             End If
             If Not AutoUpdate Then TrayIcon.BalloonTipText = "Превышен таймаут загрузки." & vbCrLf & "Попытка соединения №" & (constUpTOut / 75).ToString : TrayIcon.BalloonTipIcon = System.Windows.Forms.ToolTipIcon.Error : TrayIcon.BalloonTipTitle = "Ошибка" : TrayIcon.ShowBalloonTip(tOut)

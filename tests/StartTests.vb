@@ -10,8 +10,9 @@ Public Class StartTests
     <Fact>
     Public Sub FirstStartCreatesTheKeyAndOpensTheSettings()
         Dim said = AnswerMessageBoxes(DialogResult.OK)
-        Start(Nothing)
+        Dim main = Start(Nothing)
         Assert.Contains("первый запуск", said.Single)
+        Assert.Equal(600000, main.Timer3.Interval)
         Assert.Equal("5000", RegValue("tOut"))
         Assert.Equal("600000", RegValue("UpdateInterval"))
         Assert.Equal("00,00", RegValue("Balance"))
@@ -57,6 +58,10 @@ Public Class StartTests
         Assert.Equal("Отсутствует соединение с сервером.", main.TrayIcon.BalloonTipText)
         Assert.Equal(ToolTipIcon.Error, main.TrayIcon.BalloonTipIcon)
         Assert.Same(Global.WindowsApplication1.My.Resources.HI_NoConnect, main.TrayIcon.Icon)
+
+        CloseAll()
+        main = Start(Nothing, Changed("Balance", "5"))
+        Assert.Equal("Домашний Интернет - на счету: 5 грн.", main.TrayIcon.Text)
     End Sub
 
     <Fact>

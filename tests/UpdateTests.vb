@@ -31,6 +31,12 @@ Public Class UpdateTests
             WaitFor(Function() site.Logged("logout user") = 2)
             Assert.Equal("Домашний Интернет - на счету: 20,25 грн.", main.TrayIcon.Text)
             Assert.Equal("20,25 грн.", view.lblBalance.Text)
+
+            site.SetAccount("5.00", "-50.00")
+            main.cmsUpdate.PerformClick()
+            WaitFor(Function() site.Logged("logout user") = 3)
+            Assert.Equal("Домашний Интернет - на счету: 5 грн.", main.TrayIcon.Text)
+            Assert.Equal("5 грн.", view.lblBalance.Text)
         End Using
     End Sub
 
@@ -78,6 +84,14 @@ Public Class UpdateTests
             Assert.Same(Icons.HI_NoConnect, main.TrayIcon.Icon)
             Assert.True(main.cmsUpdate.Enabled)
             Assert.Equal(3, site.Logged("GET /update/version.txt"))
+            Assert.True(main.Timer3.Enabled)
+
+            main.cmsUpdate.PerformClick()
+            WaitFor(Function() main.TrayIcon.BalloonTipText.StartsWith("Превышен таймаут загрузки."), 30000)
+            Assert.False(main.Timer3.Enabled)
+            site.Dispose()
+            WaitFor(Function() main.TrayIcon.BalloonTipText.StartsWith("Отсутствует соединение"), 30000)
+            Assert.True(main.Timer3.Enabled)
         End Using
     End Sub
 End Class

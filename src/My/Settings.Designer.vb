@@ -55,7 +55,7 @@ Namespace My
 
         <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
-         Global.System.Configuration.DefaultSettingValueAttribute("http://updates.example")> _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://updates.example")> _
         Public ReadOnly Property UpdateUrl() As String
             Get
                 Return CType(Me("UpdateUrl"), String)
