@@ -116,7 +116,7 @@ Public Class frmMain
 
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If (r.OpenSubKey("Software\KyivstarHIBC")) Is Nothing Then
             r.CreateSubKey("Software\KyivstarHIBC")
             r = My.Computer.Registry.CurrentUser.OpenSubKey("Software\KyivstarHIBC", True)
