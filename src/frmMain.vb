@@ -128,7 +128,7 @@ Public Class frmMain
             r.SetValue("Login", "")
             r.SetValue("Password", "")
             r.SetValue("Version", My.Application.Info.Version.ToString)
-            r.setvalue("Note", "")
+            r.SetValue("Note", "")
             r.Close()
 
             useWB = False
@@ -279,14 +279,13 @@ Public Class frmMain
     Private Sub Check_New_Ver()
         Dim cVer As String 'version
         Dim newVer As String
-        Dim bVer As String
+        Dim verNote As String
         Dim nText As String
         Dim cl As New Net.WebClient
-        Dim g As String
-        Dim cCount As Integer
+        Dim notePart As String
         Dim tpath = My.Computer.FileSystem.GetTempFileName
         newVer = ""
-        bVer = ""
+        verNote = ""
         Try
             cl.DownloadFile(New Uri(My.Settings.UpdateUrl & "/version.txt"), tpath)
         Catch ex As Net.WebException
@@ -294,32 +293,25 @@ Public Class frmMain
         End Try
         FileOpen(1, tpath, OpenMode.Input)
         Input(1, newVer)
-        Input(1, bVer)
-        While Not bVer.EndsWith("}")
-            Input(1, g)
-            bVer = bVer & "," & g
+        Input(1, verNote)
+        While Not verNote.EndsWith("}")
+            Input(1, notePart)
+            verNote = verNote & "," & notePart
         End While
         FileClose(1)
-        cCount = My.Application.Info.Version.Major
-        cVer = cCount.ToString
-        cCount = My.Application.Info.Version.Minor
-        cVer = cVer + cCount.ToString
-        cCount = My.Application.Info.Version.Build
-        cVer = cVer + cCount.ToString
-        cCount = My.Application.Info.Version.Revision
-        cVer = cVer + cCount.ToString
+        cVer = My.Application.Info.Version.Major.ToString + My.Application.Info.Version.Minor.ToString + My.Application.Info.Version.Build.ToString + My.Application.Info.Version.Revision.ToString
         r = My.Computer.Registry.CurrentUser.OpenSubKey("Software\KyivstarHIBC", False)
 
         Dim w = My.Computer.Registry.CurrentUser.OpenSubKey("Software\KyivstarHIBC", True)
         If Val(newVer) > Val(cVer) Then
             nText = "Доступна новая версия. Загрузить? (Вы можете сделать это самостоятельно по адресу " & My.Settings.UpdateUrl & ")" & vbCrLf
-            If MsgBox(nText & bVer.Trim("}").Trim("{"), MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+            If MsgBox(nText & verNote.Trim("}").Trim("{"), MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                 System.Diagnostics.Process.Start(My.Settings.UpdateUrl & "/KyivStarHomeInetBalance.exe")
             End If
         Else
-            If ((bVer.Trim("}").Trim("{") <> "") And (r.getvalue("Note") <> bVer)) Then MsgBox(bVer.Trim("}").Trim("{"), MsgBoxStyle.Information) : w.SetValue("Note", bVer)
+            If ((verNote.Trim("}").Trim("{") <> "") And (r.GetValue("Note") <> verNote)) Then MsgBox(verNote.Trim("}").Trim("{"), MsgBoxStyle.Information) : w.SetValue("Note", verNote)
         End If
-        r.close()
+        r.Close()
         w.Close()
     End Sub
 
