@@ -150,8 +150,8 @@ Public Class frmMain
         Else
             r = My.Computer.Registry.CurrentUser.OpenSubKey("Software\KyivstarHIBC", False)
             frmView.lastUpdate = r.GetValue("LastUpdate")
-            Dim BAL1 = r.GetValue("Balance")
-            If BAL1.Contains(",") And BAL1.Substring(BAL1.LastIndexOf(",") + 1).Length < 2 Then TrayIcon.Text = "Домашний Интернет - на счету: " + BAL1 + "0 грн." : frmView.bal = BAL1 + "0" Else TrayIcon.Text = "Домашний Интернет - на счету: " + BAL1 + " грн." : frmView.bal = BAL1
+            Dim savedBalance = r.GetValue("Balance")
+            If savedBalance.Contains(",") And savedBalance.Substring(savedBalance.LastIndexOf(",") + 1).Length < 2 Then TrayIcon.Text = "Домашний Интернет - на счету: " + savedBalance + "0 грн." : frmView.bal = savedBalance + "0" Else TrayIcon.Text = "Домашний Интернет - на счету: " + savedBalance + " грн." : frmView.bal = savedBalance
 
             tOut = Val(r.GetValue("tOut"))
             constUpTOut = Val(r.GetValue("constUpTOut"))
