@@ -33,8 +33,8 @@ Public Class frmMain
 
             frmView.FIO = wb.Document.GetElementById("mainContentBlock").GetElementsByTagName("td").Item(1).InnerText.ToString
             For l = 0 To wb.Document.GetElementById("mainContentBlock").GetElementsByTagName("td").Count - 1
-                If (wb.Document.GetElementById("mainContentBlock").GetElementsByTagName("td").Item(l).InnerText.ToString.Length > 6) And (wb.Document.GetElementById("mainContentBlock").GetElementsByTagName("td").Item(l).InnerText.ToString.Length < 11) And (Val(wb.Document.GetElementById("mainContentBlock").GetElementsByTagName("td").Item(l).InnerText.ToString) > 999999) And (Val(wb.Document.GetElementById("mainContentBlock").GetElementsByTagName("td").Item(l).InnerText.ToString) < 10000000000) Then
-                    frmView.NumAcc = wb.Document.GetElementById("mainContentBlock").GetElementsByTagName("td").Item(l).InnerText.ToString
+                If (wb.Document.GetElementById("mainContentBlock").GetElementsByTagName("td").Item(l).InnerText.Length > 6) And (wb.Document.GetElementById("mainContentBlock").GetElementsByTagName("td").Item(l).InnerText.Length < 11) And (Val(wb.Document.GetElementById("mainContentBlock").GetElementsByTagName("td").Item(l).InnerText) > 999999) And (Val(wb.Document.GetElementById("mainContentBlock").GetElementsByTagName("td").Item(l).InnerText) < 10000000000) Then
+                    frmView.NumAcc = wb.Document.GetElementById("mainContentBlock").GetElementsByTagName("td").Item(l).InnerText
                     Exit For
                 End If
             Next
@@ -42,14 +42,14 @@ Public Class frmMain
             l = l + 6
 
             For Start = l + 1 To wb.Document.GetElementById("mainContentBlock").GetElementsByTagName("td").Count - 1
-                If wb.Document.GetElementById("mainContentBlock").GetElementsByTagName("td").Item(Start).InnerText.ToString.Trim(" ").EndsWith("грн.") Then
+                If wb.Document.GetElementById("mainContentBlock").GetElementsByTagName("td").Item(Start).InnerText.Trim(" ").EndsWith("грн.") Then
                     balance = Val(wb.Document.GetElementById("mainContentBlock").GetElementsByTagName("td").Item(Start).InnerText)
                     Exit For
                 End If
             Next
 
             For l = Start + 1 To wb.Document.GetElementById("mainContentBlock").GetElementsByTagName("td").Count - 1
-                If wb.Document.GetElementById("mainContentBlock").GetElementsByTagName("td").Item(l).InnerText.ToString.Trim(" ").EndsWith("грн.") Then
+                If wb.Document.GetElementById("mainContentBlock").GetElementsByTagName("td").Item(l).InnerText.Trim(" ").EndsWith("грн.") Then
                     frmView.Min = Val(wb.Document.GetElementById("mainContentBlock").GetElementsByTagName("td").Item(l).InnerText)
                     Exit For
                 End If
@@ -57,7 +57,7 @@ Public Class frmMain
 
 
             frmView.Tarif = wb.Document.GetElementById("mainContentBlock").GetElementsByTagName("a").Item(1).InnerText.ToString
-            Dim urlTmp As String = wb.Document.GetElementById("mainContentBlock").GetElementsByTagName("a").Item(1).OuterHtml.ToString
+            Dim urlTmp As String = wb.Document.GetElementById("mainContentBlock").GetElementsByTagName("a").Item(1).OuterHtml
             frmView.UrlTar = urlTmp.Substring(urlTmp.IndexOf(ControlChars.Quote) + 1, urlTmp.LastIndexOf(ControlChars.Quote) - urlTmp.IndexOf(ControlChars.Quote) - 1)
 
             If balance.ToString.Contains(",") And balance.ToString.Substring(balance.ToString.LastIndexOf(",") + 1).Length < 2 Then
