@@ -32,7 +32,6 @@ Public Class frmView
     End Sub
 
     Private Sub btnSettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSettings.Click
-        ' Sends Nothing as sender and args.
         My.Forms.frmMain.cmsSettings_Click(Nothing, Nothing)
     End Sub
 End Class
